@@ -22,10 +22,10 @@ Public Class Form1
     Private ListaFajlovaDV As DataView
     Private ListaFajlovaCM As CurrencyManager
     ''' <summary>
-    ''' The parent of the system directory, for example C:\Windows\System32 gives C:\Windows. Rows
-    ''' of Tip 11 are copied here.
+    ''' The Windows folder, for example C:\Windows, as the windir variable names it. Rows of Tip 11
+    ''' are copied here.
     ''' </summary>
-    Private WinDir = System.IO.Path.GetDirectoryName(System.Environment.SystemDirectory)
+    Private WinDir = Environ("windir")
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ProgressBar1.Visible = False
         ProgressBar1.Maximum = 100
