@@ -12,18 +12,12 @@ Public Class frmGlavna
         Servis1.obaviSQLkomanduAsync(txtImeBaze.Text, txtSQLkomanda.Text)
     End Sub
     ''' <summary>
-    ''' Shows the answer. Result rethrows the error of a failed call, which is shown instead.
+    ''' Shows the answer of either operation. Result rethrows the error of a failed call, which is
+    ''' shown instead.
     ''' </summary>
-    Private Sub Servis1_BazaPostojiCompleted(ByVal sender As Object, ByVal e As BazaPostojiCompletedEventArgs) Handles Servis1.BazaPostojiCompleted
+    Private Sub Servis1_Completed(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles Servis1.BazaPostojiCompleted, Servis1.obaviSQLkomanduCompleted
         Try
-            txtOdgovor.Text = e.Result
-        Catch ex As Exception
-            MsgBox(ex.GetBaseException.Message, MsgBoxStyle.Critical, "Greška")
-        End Try
-    End Sub
-    Private Sub Servis1_obaviSQLkomanduCompleted(ByVal sender As Object, ByVal e As obaviSQLkomanduCompletedEventArgs) Handles Servis1.obaviSQLkomanduCompleted
-        Try
-            txtOdgovor.Text = e.Result
+            txtOdgovor.Text = CObj(e).Result
         Catch ex As Exception
             MsgBox(ex.GetBaseException.Message, MsgBoxStyle.Critical, "Greška")
         End Try
