@@ -13,6 +13,7 @@ Public Class InstalacijaTest
     Private ReadOnly Mapa As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly Cilj As String = Path.Combine(Mapa, "Cilj")
     Private ReadOnly Forma As InstAdNPutn.Form1
+    Private Shared ReadOnly Izvori As String() = {"Putn.ex_", "Putn1.rp_", "Win.dl_", "Sys/Pomoc.dll", "Drugi.ex_", "Fin.ex_", "Konplan.tx_"}
 
     Shared Sub New()
         ' Mono reads the folder of its registry once, at the first use.
@@ -30,7 +31,7 @@ Public Class InstalacijaTest
         Directory.CreateDirectory(Path.Combine(Mapa, "Inst"))
         Forma = New InstAdNPutn.Form1 With {.ImeDir = Path.Combine(Mapa, "Inst")}
         Directory.CreateDirectory(ApBase & "Sys")
-        For Each Fajl In {"Putn.ex_", "Putn1.rp_", "Win.dl_", "Sys/Pomoc.dll", "Drugi.ex_", "Fin.ex_", "Konplan.tx_"}
+        For Each Fajl In Izvori
             File.WriteAllText(ApBase & Fajl, Fajl)
         Next
         File.WriteAllText(ApBase & "ListaFajlova.xml",
@@ -135,7 +136,7 @@ Public Class InstalacijaTest
     Public Sub Dispose() Implements IDisposable.Dispose
         Forma.Dispose()
         Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("Software\Nordaza", False)
-        For Each Fajl In {"Putn.ex_", "Putn1.rp_", "Win.dl_", "Sys/Pomoc.dll", "Drugi.ex_", "Fin.ex_", "Konplan.tx_", "ListaFajlova.xml"}
+        For Each Fajl In Izvori.Append("ListaFajlova.xml")
             File.Delete(ApBase & Fajl)
         Next
         Directory.Delete(Mapa, True)
