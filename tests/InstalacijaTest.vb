@@ -13,7 +13,7 @@ Public Class InstalacijaTest
     Private ReadOnly Mapa As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly Cilj As String = Path.Combine(Mapa, "Cilj")
     Private ReadOnly Forma As InstAdNPutn.Form1
-    Private Shared ReadOnly Izvori As String() = {"Putn.ex_", "Putn1.rp_", "Win.dl_", "Sys/Pomoc.dll", "Drugi.ex_", "Fin.ex_", "Konplan.tx_"}
+    Private Shared ReadOnly Izvori As String() = {"Putn.ex_", "Putn1.rp_", "Win.dl_", "Sys/Pomoc.dll", "Drugi.ex_", "Fin.ex_", "Konplan.tx_", "FinReporti/Promet1.rp_"}
 
     Shared Sub New()
         ' Mono reads the folder of its registry once, at the first use.
@@ -31,6 +31,7 @@ Public Class InstalacijaTest
         Directory.CreateDirectory(Path.Combine(Mapa, "Inst"))
         Forma = New InstAdNPutn.Form1 With {.ImeDir = Path.Combine(Mapa, "Inst")}
         Directory.CreateDirectory(ApBase & "Sys")
+        Directory.CreateDirectory(ApBase & "FinReporti")
         For Each Fajl In Izvori
             File.WriteAllText(ApBase & Fajl, Fajl)
         Next
@@ -120,8 +121,8 @@ Public Class InstalacijaTest
         Dim Poruke = Klikni("btnInstaliraj")
         Assert.Equal("Fin.ex_", File.ReadAllText(Path.Combine(Cilj, "Fin", "Fin.exe")))
         Assert.True(File.Exists(Path.Combine(Cilj, "Fin", "Konplan.txt")))
-        Assert.True(Directory.Exists(Path.Combine(Cilj, "Fin", "FinReporti")))
-        Assert.Equal(28, Poruke.Where(Function(p) p.StartsWith("Greška # ")).Count())
+        Assert.Equal("FinReporti/Promet1.rp_", File.ReadAllText(Path.Combine(Cilj, "Fin", "FinReporti", "Promet1.rpt")))
+        Assert.Equal(27, Poruke.Where(Function(p) p.StartsWith("Greška # ")).Count())
         Assert.Equal("Nordaza putni nalozi instalirani.", Poruke.Last())
     End Sub
 

@@ -76,6 +76,7 @@ Public Class Form1
         Try
             RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Mjesto)
             RetVal = RegKey.GetValue(Kljuc)
+            RegKey.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -127,7 +128,7 @@ Public Class Form1
         KopirajFajl1(IzvDir, "FinReporti\Tem1.rp_", ReportDir + "\Tem1.rpt")
         KopirajFajl1(IzvDir, "FinReporti\Ufa1.rp_", ReportDir + "\Ufa1.rpt")
         KopirajFajl1(IzvDir, "FinReporti\Zir1.rp_", ReportDir + "\Zir1.rpt")
-        KopirajFajl1(IzvDir, "\Fin\FinReporti\Promet1.rp_", ReportDir + "\Promet1.rpt")
+        KopirajFajl1(IzvDir, "FinReporti\Promet1.rp_", ReportDir + "\Promet1.rpt")
         ProgressBar1.Visible = False
         Label1.Text = "Gotovo."
         btnInstaliraj.Enabled = False
@@ -235,10 +236,10 @@ ErrHandler:
             BOdrDir2 = RowI("BOdrDir")
             BPosPoc = -1
             Dim tek5 As Object = ""
-            BPosPoc = InStr(BOdrDir2, ".")
+            BPosPoc = InStrRev(BOdrDir2, ".")
             If BPosPoc > 0 Then
                 BOdrDir2 = Microsoft.VisualBasic.Right(BOdrDir2, Len(BOdrDir2) - BPosPoc)
-                tek5 = Microsoft.VisualBasic.Left(BOdrDir2, BPosPoc - 1)
+                tek5 = BOdrDir2
             End If
             Dim linija51
             linija51 = True
@@ -337,7 +338,7 @@ ErrHandler:
             imafajl = False
             If KraksPos <> 0 Then
                 IzvDir2 = Trim(Microsoft.VisualBasic.Left(textt, KraksPos - 1))
-                OdrDir2 = Trim(Microsoft.VisualBasic.Right(textt, Len(textt) - KraksPos))
+                OdrDir2 = Microsoft.VisualBasic.Right(textt, Len(textt) - KraksPos).Trim()
                 imafajl = True
             End If
         End If
@@ -348,15 +349,16 @@ ErrHandler:
     End Sub
     ''' <summary>
     ''' True only when the key exists under HKLM and OpenSubKey returns it. The key is opened for
-    ''' writing.
+    ''' reading and closed again.
     ''' </summary>
     Private Function RegKeyPostoji(ByVal KeyPath)
         Dim MyKey As Microsoft.Win32.RegistryKey
-        MyKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyPath, True)
+        MyKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyPath)
         If MyKey Is Nothing Then
             RegKeyPostoji = False
         Else
             RegKeyPostoji = True
+            MyKey.Close()
         End If
     End Function
 End Class
