@@ -208,7 +208,7 @@ ErrHandler:
         ProgressBar1.Visible = True
         ProgressBar1.Value = 0
         Dim NewPath
-        Dim izvd
+        Dim IzvFajl
         For Each drv In ListaFajlovaDV
             RowI = drv.Row
             ' Tip 2 rows only create the folder osnPath\BIzvDir. The same row then goes through
@@ -219,56 +219,56 @@ ErrHandler:
                 TEKBRFAJLA = TEKBRFAJLA + 1
                 ProgressBar1.Value = (TEKBRFAJLA / UKBRFAJLOVA) * 100
             End If
-            izvd = ""
-            Dim odrd
-            odrd = ""
+            IzvFajl = ""
+            Dim IzvPodDir
+            IzvPodDir = ""
             Dim BIzvDir2
             BIzvDir2 = RowI("BIzvDir")
             Dim BPosPoc As Object = -1
-            ' BIzvDir has the form "folder\file". For "Sys\abc.dll", InStr gives 4, so izvd =
-            ' "abc.dll" and odrd = "Sys". Without a backslash, both stay "".
+            ' BIzvDir has the form "folder\file". For "Sys\abc.dll", InStr gives 4, so IzvFajl =
+            ' "abc.dll" and IzvPodDir = "Sys". Without a backslash, both stay "".
             BPosPoc = InStr(BIzvDir2, "\") 'prvo vidim ima li izvornih direktorija, da znam što kopiram iz ovog (tekućeg) direktorija, ili iz drugih
             If BPosPoc > 0 Then
-                izvd = Microsoft.VisualBasic.Right(BIzvDir2, Len(BIzvDir2) - BPosPoc)
-                odrd = Microsoft.VisualBasic.Left(BIzvDir2, BPosPoc - 1)
+                IzvFajl = Microsoft.VisualBasic.Right(BIzvDir2, Len(BIzvDir2) - BPosPoc)
+                IzvPodDir = Microsoft.VisualBasic.Left(BIzvDir2, BPosPoc - 1)
             End If
             Dim BOdrDir2 As Object = ""
             BOdrDir2 = RowI("BOdrDir")
             BPosPoc = -1
-            Dim tek5 As Object = ""
+            Dim Ekstenzija As Object = ""
             BPosPoc = InStrRev(BOdrDir2, ".")
             If BPosPoc > 0 Then
                 BOdrDir2 = Microsoft.VisualBasic.Right(BOdrDir2, Len(BOdrDir2) - BPosPoc)
-                tek5 = BOdrDir2
+                Ekstenzija = BOdrDir2
             End If
-            Dim linija51
-            linija51 = True
+            Dim Kopiraj
+            Kopiraj = True
             ' A report layout is copied only when chkPregazi is checked. Every other file is
             ' always copied.
-            If UCase(tek5) = "RPT" Then
+            If UCase(Ekstenzija) = "RPT" Then
                 If Me.chkPregazi.Checked Then
-                    linija51 = True
+                    Kopiraj = True
                 Else
-                    linija51 = False
+                    Kopiraj = False
                 End If
             Else
-                linija51 = True
+                Kopiraj = True
             End If
-            If linija51 = True Then 'pregazi samo ako je checkirana checkbox
+            If Kopiraj = True Then 'pregazi samo ako je checkirana checkbox
 
                 ' Outside "Sys", Tip 1 goes under osnPath and Tip 11 under the Windows folder,
                 ' both from IzvDir. Other Tip values copy nothing here. Rows from "Sys" always go
                 ' under osnPath, read from IzvDir plus "Sys\".
-                If odrd <> "Sys" Then
+                If IzvPodDir <> "Sys" Then
                     If RowI("Tip") = 1 Then
-                        KopirajFajlN(IzvDir + "\", izvd, osnPath + "\" + RowI("BOdrDir"))
+                        KopirajFajlN(IzvDir + "\", IzvFajl, osnPath + "\" + RowI("BOdrDir"))
                     End If
                     If RowI("Tip") = 11 Then
-                        KopirajFajlN(IzvDir + "\", izvd, WinDir + "\" + RowI("BOdrDir"))
+                        KopirajFajlN(IzvDir + "\", IzvFajl, WinDir + "\" + RowI("BOdrDir"))
                     End If
                 Else
                     Dim NewIzvD = IzvDir + "Sys\"
-                    KopirajFajlN(NewIzvD, izvd, osnPath + "\" + RowI("BOdrDir")) 'sys nema direktorija pa tako i ne mogu imati 11
+                    KopirajFajlN(NewIzvD, IzvFajl, osnPath + "\" + RowI("BOdrDir")) 'sys nema direktorija pa tako i ne mogu imati 11
                 End If
             End If
         Next
@@ -327,18 +327,18 @@ ErrHandler:
     Public Sub ProcitajTekst()
         Dim IzvDir2 As Object = ""
         Dim OdrDir2 As Object = ""
-        Dim KraksPos
+        Dim TockaZarezPos
         Dim imafajl
-        Dim textt As String
+        Dim Tekst As String
         'čita instalacijski direktorij programa sa izvornim fajlovima
         Dim PunoIme = ImeDir + "\" + ImeFajla
         If System.IO.File.Exists(PunoIme) Then
-            textt = System.IO.File.ReadAllText(PunoIme)
-            KraksPos = InStr(textt, ";")
+            Tekst = System.IO.File.ReadAllText(PunoIme)
+            TockaZarezPos = InStr(Tekst, ";")
             imafajl = False
-            If KraksPos <> 0 Then
-                IzvDir2 = Trim(Microsoft.VisualBasic.Left(textt, KraksPos - 1))
-                OdrDir2 = Microsoft.VisualBasic.Right(textt, Len(textt) - KraksPos).Trim()
+            If TockaZarezPos <> 0 Then
+                IzvDir2 = Trim(Microsoft.VisualBasic.Left(Tekst, TockaZarezPos - 1))
+                OdrDir2 = Microsoft.VisualBasic.Right(Tekst, Len(Tekst) - TockaZarezPos).Trim()
                 imafajl = True
             End If
         End If
