@@ -47,14 +47,14 @@ Public Class Form1
                 Button1.Enabled = False
                 Exit Sub
             End If
-            OdrDir = ProcitajUlDirUg("Software\Nordaza", "OdrDir")
+            OdrDir = ProcitajUlDirUg(KLJ, "OdrDir")
             If OdrDir = Nothing Then
                 MsgBox("Osnovna instalacija Nordaza programa nije obavljena." & vbCr & vbCr _
                     & "Izađite iz ovog programa i pokrenite osnovni SETUP.EXE za Nordaza.net programe.")
                 Button1.Enabled = False
                 Exit Sub
             End If
-            IzvDir = ProcitajUlDirUg("Software\Nordaza", "IzvDir")
+            IzvDir = ProcitajUlDirUg(KLJ, "IzvDir")
         End If
         ' Whatever the text file or registry gave, IzvDir always ends as the application folder.
         IzvDir = TekPath 'nakon setupa
@@ -328,18 +328,15 @@ ErrHandler:
         Dim IzvDir2 As Object = ""
         Dim OdrDir2 As Object = ""
         Dim TockaZarezPos
-        Dim imafajl
         Dim Tekst As String
         'čita instalacijski direktorij programa sa izvornim fajlovima
         Dim PunoIme = ImeDir + "\" + ImeFajla
         If System.IO.File.Exists(PunoIme) Then
             Tekst = System.IO.File.ReadAllText(PunoIme)
             TockaZarezPos = InStr(Tekst, ";")
-            imafajl = False
             If TockaZarezPos <> 0 Then
                 IzvDir2 = Trim(Microsoft.VisualBasic.Left(Tekst, TockaZarezPos - 1))
                 OdrDir2 = Microsoft.VisualBasic.Right(Tekst, Len(Tekst) - TockaZarezPos).Trim()
-                imafajl = True
             End If
         End If
         ' Both fields are always overwritten, with "" when the file is missing or has no
